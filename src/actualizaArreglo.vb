@@ -265,6 +265,10 @@ Public Class actualizaArreglo
         ' changes it.
         DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = valor
         DataGridView1.RefreshEdit()
+        ' Mono commits the text as typed after this event, so the value is set again once the edit
+        ' is committed.
+        Dim celda As DataGridViewCell = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex)
+        BeginInvoke(New Action(Sub() celda.Value = valor))
 
     End Sub
 

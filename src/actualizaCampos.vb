@@ -95,6 +95,10 @@ Public Class actualizaCampos
         ' through ByRef with the picked value.
         DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = valorCapturado
         DataGridView1.RefreshEdit()
+        ' Mono commits the text as typed after this event, so the value is set again once the edit
+        ' is committed.
+        Dim celda As DataGridViewCell = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex)
+        BeginInvoke(New Action(Sub() celda.Value = valorCapturado))
 
     End Sub
     ''' <summary>

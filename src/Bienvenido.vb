@@ -1,0 +1,9 @@
+''' <summary>
+''' Welcome dialog that Melvovo shows when it starts.
+''' </summary>
+Public Class Bienvenido
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Me.Close()
+    End Sub
+End Class

@@ -1,0 +1,215 @@
+''' <summary>
+''' The jobs of the schema menu and the pickers, through the screens as the program joins them, and
+''' the Util rules they rest on.
+''' </summary>
+Public Class EsquemaTests
+    Private Shared Function Descripcion(ByVal tabla As String) As String()()
+        Dim nCampos, nKeys As Integer
+        Util.numeroCampos(tabla, nCampos, nKeys)
+        Dim nombres(nCampos), tipos(nCampos), capturas(nCampos), tablas(nCampos) As String
+        Dim Keys(nKeys) As Integer
+        Util.cargarDescripcionTabla(tabla, nombres, Keys, tipos, capturas, tablas)
+        Return {nombres.Skip(1).ToArray(), tipos.Skip(1).ToArray(), capturas.Skip(1).ToArray(), tablas.Skip(1).ToArray(), Keys.Skip(1).Select(Function(k) k.ToString).ToArray()}
+    End Function
+
+    <Fact>
+    Public Sub SeleccionarLaBDLaCambiaYCancelarLaConserva()
+        Dim archivo As String = Path.Combine(Path.GetTempPath(), "elegida.db")
+        File.WriteAllText(archivo, "")
+        Util.dataBase = ""
+        Using principal As New Melvovo()
+            Responder(AddressOf principal.SeleccionaLaBDToolStripMenuItem.PerformClick, Escribe(archivo))
+            Assert.Equal(archivo, Util.dataBase)
+            Responder(AddressOf principal.SeleccionaLaBDToolStripMenuItem.PerformClick, Pulsa("Cancel"))
+            Assert.Equal(archivo, Util.dataBase)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Fields in column order with their type codes, keys in key order, and the catalog tablas; a
+    ''' table with no declared key takes field 1 as its key.
+    ''' </summary>
+    <Fact>
+    Public Sub ProcesarElEsquemaDescribeCadaTablaYLlenaElCatalogo()
+        Base.Nueva()
+        Using principal As New Melvovo()
+            Assert.Single(Responder(AddressOf principal.ProcesaElEsquemaDeLaBDToolStripMenuItem.PerformClick, Pulsa("OK")))
+        End Using
+        Dim clientes As String()() = Descripcion("clientes")
+        Assert.Equal({"codigo", "sucursal", "nombre", "edad", "saldo", "pais"}, clientes(0))
+        Assert.Equal({"s", "i", "s", "i", "f", "s"}, clientes(1))
+        Assert.Equal({"TextBox1", "TextBox2", "TextBox3", "TextBox4", "TextBox5", "TextBox6"}, clientes(2))
+        Assert.All(clientes(3), Sub(t) Assert.Equal("", t))
+        Assert.Equal({"1", "2"}, clientes(4))
+        Assert.Equal({"1"}, Descripcion("notas")(4))
+        Assert.Equal(4L, Consulta("SELECT COUNT(*) FROM tablas"))
+        Assert.Equal({"nombre"}, Descripcion("tablas")(0))
+    End Sub
+
+    <Fact>
+    Public Sub ComplementarLosCamposGuardaLasEdicionesYLasMuestraAlVolver()
+        Base.NuevaProcesada()
+        Dim vueltos As String() = Nothing
+        Using principal As New Melvovo()
+            Responder(AddressOf principal.ComplementaElEsquemaDeLaBDToolStripMenuItem.PerformClick,
+                Sub(f)
+                    Dim forma As completarEsquema = f
+                    Assert.Contains("clientes", forma.ComboBox1.Items.Cast(Of String)())
+                    EligeTabla(forma.ComboBox1, "clientes")
+                    Clic(forma.Button1)
+                    forma.DialogResult = DialogResult.Cancel
+                End Sub,
+                Sub(f)
+                    Dim forma As actualizaCampos = f
+                    forma.DataGridView1.Rows(5).Cells(1).Value = "ComboBox6"
+                    forma.DataGridView1.Rows(5).Cells(2).Value = "paises"
+                    Clic(forma.Button1)
+                End Sub,
+                Pulsa("Yes"), Pulsa("OK"))
+            Responder(AddressOf principal.ComplementaElEsquemaDeLaBDToolStripMenuItem.PerformClick,
+                Sub(f)
+                    Dim forma As completarEsquema = f
+                    EligeTabla(forma.ComboBox1, "clientes")
+                    Clic(forma.Button1)
+                    forma.DialogResult = DialogResult.Cancel
+                End Sub,
+                Sub(f)
+                    Dim forma As actualizaCampos = f
+                    vueltos = {forma.DataGridView1.Rows(5).Cells(1).Value, forma.DataGridView1.Rows(5).Cells(2).Value}
+                    Clic(forma.Button2)
+                End Sub,
+                Pulsa("No"))
+        End Using
+        Assert.Equal({"ComboBox6", "paises"}, vueltos)
+        Dim clientes As String()() = Descripcion("clientes")
+        Assert.Equal("ComboBox6", clientes(2)(5))
+        Assert.Equal("paises", clientes(3)(5))
+        Assert.Equal("TextBox5", clientes(2)(4))
+    End Sub
+
+    <Fact>
+    Public Sub ComplementarLasLlavesGuardaEnElCampoDeCadaLlave()
+        Base.NuevaProcesada()
+        Using principal As New Melvovo()
+            Responder(AddressOf principal.ComplementaElEsquemaDeLaBDToolStripMenuItem.PerformClick,
+                Sub(f)
+                    Dim forma As completarEsquema = f
+                    EligeTabla(forma.ComboBox1, "clientes")
+                    Clic(forma.Button2)
+                    forma.DialogResult = DialogResult.Cancel
+                End Sub,
+                Sub(f)
+                    Dim forma As actualizaCampos = f
+                    Assert.Equal("sucursal", forma.DataGridView1.Rows(1).Cells(0).Value)
+                    forma.DataGridView1.Rows(1).Cells(1).Value = "ComboBox2"
+                    Clic(forma.Button1)
+                End Sub,
+                Pulsa("Yes"), Pulsa("OK"))
+        End Using
+        Dim clientes As String()() = Descripcion("clientes")
+        Assert.Equal({"TextBox1", "ComboBox2", "TextBox3"}, clientes(2).Take(3))
+        Assert.Equal({"1", "2"}, clientes(4))
+    End Sub
+
+    <Fact>
+    Public Sub AgregarUnaVistaLaDescribeConSuPrimerCampoComoLlave()
+        Base.NuevaProcesada()
+        Using principal As New Melvovo()
+            Responder(AddressOf principal.ComplementaElEsquemaDeLaBDToolStripMenuItem.PerformClick,
+                Sub(f)
+                    Clic(CType(f, completarEsquema).Button3)
+                    f.DialogResult = DialogResult.Cancel
+                End Sub,
+                Escribe("vistaSaldos"), Escribe("2"),
+                Sub(f)
+                    Dim forma As actualizaCampos = f
+                    forma.DataGridView1.Rows(0).Cells(0).Value = "codigo"
+                    forma.DataGridView1.Rows(1).Cells(0).Value = "saldo"
+                    forma.DataGridView1.Rows(1).Cells(1).Value = "TextBox2"
+                    Clic(forma.Button1)
+                End Sub,
+                Pulsa("Yes"), Pulsa("OK"))
+        End Using
+        Dim vista As String()() = Descripcion("vistaSaldos")
+        Assert.Equal({"codigo", "saldo"}, vista(0))
+        Assert.Equal("TextBox2", vista(2)(1))
+        Assert.Equal({"1"}, vista(4))
+    End Sub
+
+    ''' <summary>
+    ''' In the grid editor, an unknown capture type opens the type list and asks for the control
+    ''' number; a validating table that does not exist opens the list of tables.
+    ''' </summary>
+    <Fact>
+    Public Sub LaRejillaEligeTipoDeCapturaYTablaDeValidacionDeLasListas()
+        Base.NuevaProcesada()
+        Dim datos(1, 3) As String
+        datos(1, 1) = "pais" : datos(1, 2) = "TextBox6" : datos(1, 3) = ""
+        Using editor As New actualizaCampos()
+            Dim textos = Responder(Sub() editor.inicia("Campos", datos, "clientes", {"", "Campo", "Tipo De Captura", "Tabla"}, 1, 3, {"", "String", "String", "String"}),
+                Sub(f)
+                    Teclea(editor.DataGridView1, 0, 1, "Combo")
+                    Teclea(editor.DataGridView1, 0, 2, "paisez")
+                    Application.DoEvents()
+                    Clic(editor.Button1)
+                End Sub,
+                Elige("ComboBox"), Escribe("6"), Elige("paises"))
+            Assert.Equal({"actualizaCampos", "SeleccionDeArreglo", "Melvovo", "Seleccion De Registros de la Tabla de tablas"}, textos)
+        End Using
+        Assert.Equal({"ComboBox6", "paises"}, {datos(1, 2), datos(1, 3)})
+    End Sub
+
+    ''' <summary>
+    ''' Rows in key order; the exact search finds the whole value, the range search the first value
+    ''' not below it; the clicked row's keys come back.
+    ''' </summary>
+    <Fact>
+    Public Sub SeleccionListaEnOrdenDeLlaveBuscaYDevuelveLasLlaves()
+        Base.NuevaProcesada()
+        Dim llaves(20) As String
+        Dim orden As New List(Of String)
+        Dim hallados As New List(Of String)
+        Using seleccion As New Seleccion()
+            Responder(Sub() seleccion.Inicia("clientes", llaves),
+                Sub(f)
+                    Dim rejilla As DataGridView = seleccion.DataGridView1
+                    orden.AddRange(rejilla.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value & "/" & r.Cells(1).Value)))
+                    seleccion.ComboBox1.SelectedItem = "nombre"
+                    seleccion.CheckBox1.Checked = True
+                    Clic(seleccion.Button1)
+                    hallados.Add(rejilla.CurrentRow.Cells(2).Value)
+                    seleccion.CheckBox1.Checked = False
+                    Clic(seleccion.Button1)
+                    hallados.Add(rejilla.CurrentRow.Cells(2).Value)
+                    Clic(rejilla)
+                End Sub,
+                Escribe("luis"), Escribe("M"))
+        End Using
+        Assert.Equal({"A1/1", "A1/2", "B2/1"}, orden)
+        Assert.Equal({"Luis", "Pedro"}, hallados)
+        Assert.Equal({"A1", "2"}, {llaves(1), llaves(2)})
+    End Sub
+
+    <Fact>
+    Public Sub UnaDescripcionGuardadaSeLeeIgual()
+        Dim ruta As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString()) & "/"
+        Util.guardarDatosDeLaTabla("t", ruta, {"", "a", "b", "c"}, {0, 3, 1}, {"", "s", "i", "f"}, {"", "TextBox1", "ComboBox2", "TextBox3"}, {"", "", "paises", Nothing})
+        Dim nombres(3), tipos(3), capturas(3), tablas(3) As String
+        Dim Keys(2) As Integer
+        Util.cargarDatosDeLaTabla("t", ruta, nombres, Keys, tipos, capturas, tablas)
+        Assert.Equal({"a", "b", "c"}, nombres.Skip(1))
+        Assert.Equal({3, 1}, Keys.Skip(1))
+        Assert.Equal({"s", "i", "f"}, tipos.Skip(1))
+        Assert.Equal({"TextBox1", "ComboBox2", "TextBox3"}, capturas.Skip(1))
+        Assert.Equal({"", "paises", ""}, tablas.Skip(1))
+    End Sub
+
+    <Fact>
+    Public Sub ObtieneDescripcionDaElCampoDelRenglonDeEsasLlavesOVacio()
+        Base.NuevaProcesada()
+        Assert.Equal("Mexico", Util.obtieneDescripcion("paises", 2, {"", "MX"}))
+        Assert.Equal("", Util.obtieneDescripcion("paises", 2, {"", "XX"}))
+        Assert.Equal("Pedro", Util.obtieneDescripcion("clientes", 3, {"", "A1", "2"}))
+        Assert.Equal("clientes", Util.obtieneDescripcion("tablas", 1, {"", "clientes"}))
+    End Sub
+End Class

@@ -1,0 +1,46 @@
+Imports System.Reflection
+<Assembly: CollectionBehavior(CollectionBehavior.CollectionPerAssembly)>
+
+Public Class ProgramaTests
+    ''' <summary>
+    ''' My.Application's main form, shown as the program shows it: the welcome dialog first, then
+    ''' the menus; Salida ends it.
+    ''' </summary>
+    <Fact>
+    Public Sub ElProgramaArrancaConLaBienvenidaYSusMenus()
+        Dim aplicacion As New Global.Melvovo.My.MyApplication()
+        Dim protegido As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        GetType(Global.Melvovo.My.MyApplication).GetMethod("OnCreateMainForm", protegido).Invoke(aplicacion, Nothing)
+        Dim principal As Melvovo = GetType(Global.Melvovo.My.MyApplication).GetProperty("MainForm", protegido).GetValue(aplicacion)
+
+        Assert.Equal({"Bienvenido"}, Responder(AddressOf principal.Show, Pulsa("Aceptar")))
+        Assert.True(principal.Visible)
+        Assert.Equal({"Esquema BD", "Generación de Actualizadores", "?", "Salida"}, principal.MenuStrip1.Items.Cast(Of ToolStripItem)().Select(Function(m) m.Text))
+
+        principal.SalidaToolStripMenuItem1.PerformClick()
+        Assert.True(principal.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub ElMenuInterrogacionAbreLaAyuda()
+        Using principal As New Melvovo()
+            Dim ayuda As String = ""
+            Responder(AddressOf principal.SalidaToolStripMenuItem.PerformClick,
+                      Sub(f)
+                          ayuda = Controles(f).OfType(Of Label)().First().Text
+                          Pulsa("Cerrar")(f)
+                      End Sub)
+            Assert.Contains("Procesa el esquema", ayuda)
+            Assert.Contains("Actualizador Tabular", ayuda)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ElRegistroRechazaUnCodigoDeOtraLongitudSinEscribirArchivo()
+        Using registro As New leeRegistro()
+            registro.TextBox1.Text = "12345"
+            Assert.Equal({"Registro inválido"}, Responder(Sub() Clic(registro.Button1), Pulsa("OK")))
+            Assert.False(File.Exists("TA_900102"))
+        End Using
+    End Sub
+End Class

@@ -228,4 +228,26 @@ Module Util
         Console.WriteLine(linea)
     End Sub
 
+    ''' <summary>
+    ''' The generated screens keep a record as parallel arrays of field names and values.
+    ''' </summary>
+    Public Function recuperaValor(ByVal nombre As String, ByVal nombresCampos() As String, ByVal valoresCampos() As String) As String
+        Return valoresCampos(Array.IndexOf(nombresCampos, nombre))
+    End Function
+
+    Public Sub cargaCampo(ByVal nombre As String, ByVal valor As String, ByVal nombresCampos() As String, ByVal valoresCampos() As String)
+        valoresCampos(Array.IndexOf(nombresCampos, nombre)) = valor
+    End Sub
+
+    ''' <summary>
+    ''' Whether texto converts to the type of variable.
+    ''' </summary>
+    Public Function validar(ByVal texto As String, ByVal variable As Object) As Boolean
+        Try
+            Convert.ChangeType(texto, variable.GetType())
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 End Module

@@ -151,7 +151,7 @@ Public Class actualizaArreglo
 
         ' The grid is detached before the bound DataSet is disposed, and a fresh DataSet is then
         ' built from arr.
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
         DataSetDelArchivo.Dispose()
         DataSetDelArchivo = New DataSet("Archivo")
 
@@ -188,7 +188,7 @@ Public Class actualizaArreglo
         nR = i
         archEntrada.Close()
 
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
         DataSetDelArchivo.Dispose()
         DataSetDelArchivo = New DataSet("Archivo")
 

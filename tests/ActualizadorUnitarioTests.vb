@@ -1,0 +1,70 @@
+Public Class ActualizadorUnitarioTests
+    ''' <summary>
+    ''' Button2 as the user runs it: with no table it asks for one; with clientes, whose pais field
+    ''' the user relates with Button3 to ComboBox6 validated by paises, it writes clientes.vb.
+    ''' </summary>
+    <Fact>
+    Public Sub GenerarEscribeLaClaseSusCamposYSusValidaciones()
+        Base.NuevaProcesada()
+        Dim generado As String = Path.Combine(Application.StartupPath, "ActualizadorUnitarioPlantilla", "clientes.vb")
+        File.Delete(generado)
+        Using principal As New Melvovo()
+            Dim textos = Responder(AddressOf principal.ActualizadorUnitarioToolStripMenuItem.PerformClick,
+                Sub(f)
+                    Dim forma As actualizadorUnitario = f
+                    Clic(forma.Button2)
+                    EligeTabla(forma.ComboBox1, "clientes")
+                    Clic(forma.Button3)
+                    Clic(forma.Button2)
+                    forma.DialogResult = DialogResult.Cancel
+                End Sub,
+                Pulsa("OK"),
+                Sub(f)
+                    Dim forma As actualizaArreglo = f
+                    forma.DataGridView1.Rows(5).Cells(1).Value = "ComboBox6"
+                    forma.DataGridView1.Rows(5).Cells(2).Value = "paises"
+                    Clic(forma.Button1)
+                End Sub,
+                Pulsa("No"), Pulsa("OK"))
+            Assert.Equal("Seleccione una tabla", textos(1))
+            Assert.Equal("Proceso Terminado, puede utilizar el actualizador Unitario de la tabla (clientes)", textos.Last())
+        End Using
+        Dim lineas As String() = File.ReadAllLines(generado)
+        Dim codigo As String = File.ReadAllText(generado)
+        Assert.Contains("Public Class clientes", lineas)
+        Assert.Contains("    Dim tablaPrimaria As String = ""clientes""", lineas)
+        Assert.Contains("   Dim edad As  Integer".PadRight(50) & "'TextBox4", lineas)
+        Assert.Contains("Private Sub ComboBox6_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox6.LostFocus", codigo)
+        Assert.Contains("Util.obtieneDescripcion( ""paises"", 2, K)", codigo)
+        Assert.Contains("If Not Util.validar(TextBox4.Text,edad) Then", codigo)
+    End Sub
+End Class
+
+Public Class ActualizaArregloTests
+    ''' <summary>
+    ''' Guardar writes TiposCapturaPara_&lt;tabla&gt;.txt in the chosen folder, one value per
+    ''' line; Leer loads a saved file back into the grid.
+    ''' </summary>
+    <Fact>
+    Public Sub GuardarEscribeElArchivoYLeerLoCargaEnLaRejilla()
+        Dim archivo As String = Path.Combine(Application.StartupPath, "TiposCapturaPara_prueba.txt")
+        File.Delete(archivo)
+        Dim datos(2, 3) As String
+        datos(1, 1) = "a" : datos(1, 2) = "TextBox1" : datos(1, 3) = ""
+        datos(2, 1) = "b" : datos(2, 2) = "ComboBox2" : datos(2, 3) = "paises"
+        Dim leidos As String() = Nothing
+        Using editor As New actualizaArreglo()
+            Responder(Sub() editor.inicia("Tipos", datos, "prueba", {"", "Campo", "Tipo", "Tabla"}, 2, 3, {"", "String", "String", "String"}),
+                Sub(f)
+                    Clic(editor.Button3)
+                    editor.DataGridView1.Rows(1).Cells(1).Value = "TextBox9"
+                    Clic(editor.Button4)
+                    leidos = editor.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value))).ToArray()
+                    Clic(editor.Button2)
+                End Sub,
+                Pulsa("OK"), Pulsa("OK"), Escribe(archivo))
+        End Using
+        Assert.Equal({"a", "TextBox1", "", "b", "ComboBox2", "paises"}, File.ReadAllLines(archivo))
+        Assert.Equal({"a", "TextBox1", "", "b", "ComboBox2", "paises"}, leidos)
+    End Sub
+End Class

@@ -413,7 +413,7 @@ Public Class actualizadorTabular
             rw.WriteLine(linea)
             linea = "       Dim x As New Seleccion()"
             rw.WriteLine(linea)
-            linea = "       K(1) = " & """"
+            linea = "       K(1) = " & """"""
             rw.WriteLine(linea)
 
             linea = "       x.Inicia(""" & tablaExistencia(i) & """" & ", K)"

@@ -41,6 +41,9 @@ Public Class SeleccionDeArreglo
             Llaves(i) = DataGridView1.CurrentRow.Cells(i - 1).Value.ToString
         Next i
 
+        ' Mono re-enables the windows that a dialog disabled when it closes, not when it is
+        ' disposed.
+        Close()
         Dispose()
     End Sub
     ''' <summary>

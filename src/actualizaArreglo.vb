@@ -53,16 +53,21 @@ Public Class actualizaArreglo
             If resp <> "Yes" Then
                 ' The grid has already been copied into arr above, so the caller keeps the edits
                 ' even when the user declines to save.
+                ' Mono re-enables the windows that a dialog disabled when it closes, not when it is
+                ' disposed.
+                Me.Close()
                 Me.Dispose()
                 Exit Sub
             Else
                 Call escribe()
             End If
         End If
+        Me.Close()
         Me.Dispose()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Me.Close()
         Me.Dispose()
     End Sub
 

@@ -46,11 +46,15 @@ Public Class actualizaCampos
                 arr(r + 1, c + 1) = DataGridView1.Rows(r).Cells(c).Value.ToString
             Next
         Next
+        ' Mono re-enables the windows that a dialog disabled when it closes, not when it is
+        ' disposed.
+        Close()
         Dispose()
 
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Close()
         Dispose()
     End Sub
 

@@ -12,17 +12,17 @@ Public Class ActualizadorTabularTests
             Dim textos = Responder(AddressOf principal.ActualizadorTabularToolStripMenuItem.PerformClick,
                 Sub(f)
                     Dim forma As actualizadorTabular = f
-                    Clic(forma.Button2)
+                    forma.Button2.PerformClick()
                     EligeTabla(forma.ComboBox1, "clientes")
-                    Clic(forma.Button3)
-                    Clic(forma.Button2)
-                    forma.DialogResult = DialogResult.Cancel
+                    forma.Button3.PerformClick()
+                    forma.Button2.PerformClick()
+                    forma.Close()
                 End Sub,
                 Pulsa("OK"),
                 Sub(f)
                     Dim forma As actualizaArreglo = f
                     forma.DataGridView1.Rows(5).Cells(2).Value = "paises"
-                    Clic(forma.Button1)
+                    forma.Button1.PerformClick()
                 End Sub,
                 Pulsa("No"), Pulsa("OK"))
             Assert.Equal("Seleccione una tabla", textos(1))

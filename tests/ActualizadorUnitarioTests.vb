@@ -12,18 +12,18 @@ Public Class ActualizadorUnitarioTests
             Dim textos = Responder(AddressOf principal.ActualizadorUnitarioToolStripMenuItem.PerformClick,
                 Sub(f)
                     Dim forma As actualizadorUnitario = f
-                    Clic(forma.Button2)
+                    forma.Button2.PerformClick()
                     EligeTabla(forma.ComboBox1, "clientes")
-                    Clic(forma.Button3)
-                    Clic(forma.Button2)
-                    forma.DialogResult = DialogResult.Cancel
+                    forma.Button3.PerformClick()
+                    forma.Button2.PerformClick()
+                    forma.Close()
                 End Sub,
                 Pulsa("OK"),
                 Sub(f)
                     Dim forma As actualizaArreglo = f
                     forma.DataGridView1.Rows(5).Cells(1).Value = "ComboBox6"
                     forma.DataGridView1.Rows(5).Cells(2).Value = "paises"
-                    Clic(forma.Button1)
+                    forma.Button1.PerformClick()
                 End Sub,
                 Pulsa("No"), Pulsa("OK"))
             Assert.Equal("Seleccione una tabla", textos(1))
@@ -56,11 +56,11 @@ Public Class ActualizaArregloTests
         Using editor As New actualizaArreglo()
             Responder(Sub() editor.inicia("Tipos", datos, "prueba", {"", "Campo", "Tipo", "Tabla"}, 2, 3, {"", "String", "String", "String"}),
                 Sub(f)
-                    Clic(editor.Button3)
+                    editor.Button3.PerformClick()
                     editor.DataGridView1.Rows(1).Cells(1).Value = "TextBox9"
-                    Clic(editor.Button4)
+                    editor.Button4.PerformClick()
                     leidos = editor.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value))).ToArray()
-                    Clic(editor.Button2)
+                    editor.Button2.PerformClick()
                 End Sub,
                 Pulsa("OK"), Pulsa("OK"), Escribe(archivo))
         End Using

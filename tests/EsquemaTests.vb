@@ -56,27 +56,28 @@ Public Class EsquemaTests
                     Dim forma As completarEsquema = f
                     Assert.Contains("clientes", forma.ComboBox1.Items.Cast(Of String)())
                     EligeTabla(forma.ComboBox1, "clientes")
-                    Clic(forma.Button1)
-                    forma.DialogResult = DialogResult.Cancel
+                    forma.Button1.PerformClick()
+                    Assert.True(forma.Enabled)
+                    forma.Close()
                 End Sub,
                 Sub(f)
                     Dim forma As actualizaCampos = f
                     forma.DataGridView1.Rows(5).Cells(1).Value = "ComboBox6"
                     forma.DataGridView1.Rows(5).Cells(2).Value = "paises"
-                    Clic(forma.Button1)
+                    forma.Button1.PerformClick()
                 End Sub,
                 Pulsa("Yes"), Pulsa("OK"))
             Responder(AddressOf principal.ComplementaElEsquemaDeLaBDToolStripMenuItem.PerformClick,
                 Sub(f)
                     Dim forma As completarEsquema = f
                     EligeTabla(forma.ComboBox1, "clientes")
-                    Clic(forma.Button1)
-                    forma.DialogResult = DialogResult.Cancel
+                    forma.Button1.PerformClick()
+                    forma.Close()
                 End Sub,
                 Sub(f)
                     Dim forma As actualizaCampos = f
                     vueltos = {forma.DataGridView1.Rows(5).Cells(1).Value, forma.DataGridView1.Rows(5).Cells(2).Value}
-                    Clic(forma.Button2)
+                    forma.Button2.PerformClick()
                 End Sub,
                 Pulsa("No"))
         End Using
@@ -95,14 +96,14 @@ Public Class EsquemaTests
                 Sub(f)
                     Dim forma As completarEsquema = f
                     EligeTabla(forma.ComboBox1, "clientes")
-                    Clic(forma.Button2)
-                    forma.DialogResult = DialogResult.Cancel
+                    forma.Button2.PerformClick()
+                    forma.Close()
                 End Sub,
                 Sub(f)
                     Dim forma As actualizaCampos = f
                     Assert.Equal("sucursal", forma.DataGridView1.Rows(1).Cells(0).Value)
                     forma.DataGridView1.Rows(1).Cells(1).Value = "ComboBox2"
-                    Clic(forma.Button1)
+                    forma.Button1.PerformClick()
                 End Sub,
                 Pulsa("Yes"), Pulsa("OK"))
         End Using
@@ -117,8 +118,8 @@ Public Class EsquemaTests
         Using principal As New Melvovo()
             Responder(AddressOf principal.ComplementaElEsquemaDeLaBDToolStripMenuItem.PerformClick,
                 Sub(f)
-                    Clic(CType(f, completarEsquema).Button3)
-                    f.DialogResult = DialogResult.Cancel
+                    CType(f, completarEsquema).Button3.PerformClick()
+                    f.Close()
                 End Sub,
                 Escribe("vistaSaldos"), Escribe("2"),
                 Sub(f)
@@ -126,7 +127,7 @@ Public Class EsquemaTests
                     forma.DataGridView1.Rows(0).Cells(0).Value = "codigo"
                     forma.DataGridView1.Rows(1).Cells(0).Value = "saldo"
                     forma.DataGridView1.Rows(1).Cells(1).Value = "TextBox2"
-                    Clic(forma.Button1)
+                    forma.Button1.PerformClick()
                 End Sub,
                 Pulsa("Yes"), Pulsa("OK"))
         End Using
@@ -151,7 +152,8 @@ Public Class EsquemaTests
                     Teclea(editor.DataGridView1, 0, 1, "Combo")
                     Teclea(editor.DataGridView1, 0, 2, "paisez")
                     Application.DoEvents()
-                    Clic(editor.Button1)
+                    Assert.True(editor.Enabled)
+                    editor.Button1.PerformClick()
                 End Sub,
                 Elige("ComboBox"), Escribe("6"), Elige("paises"))
             Assert.Equal({"actualizaCampos", "SeleccionDeArreglo", "Melvovo", "Seleccion De Registros de la Tabla de tablas"}, textos)
@@ -176,10 +178,10 @@ Public Class EsquemaTests
                     orden.AddRange(rejilla.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value & "/" & r.Cells(1).Value)))
                     seleccion.ComboBox1.SelectedItem = "nombre"
                     seleccion.CheckBox1.Checked = True
-                    Clic(seleccion.Button1)
+                    seleccion.Button1.PerformClick()
                     hallados.Add(rejilla.CurrentRow.Cells(2).Value)
                     seleccion.CheckBox1.Checked = False
-                    Clic(seleccion.Button1)
+                    seleccion.Button1.PerformClick()
                     hallados.Add(rejilla.CurrentRow.Cells(2).Value)
                     Clic(rejilla)
                 End Sub,

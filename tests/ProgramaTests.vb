@@ -38,8 +38,9 @@ Public Class ProgramaTests
     <Fact>
     Public Sub ElRegistroRechazaUnCodigoDeOtraLongitudSinEscribirArchivo()
         Using registro As New leeRegistro()
+            registro.Show()
             registro.TextBox1.Text = "12345"
-            Assert.Equal({"Registro inválido"}, Responder(Sub() Clic(registro.Button1), Pulsa("OK")))
+            Assert.Equal({"Registro inválido"}, Responder(Sub() registro.Button1.PerformClick(), Pulsa("OK")))
             Assert.False(File.Exists("TA_900102"))
         End Using
     End Sub

@@ -21,14 +21,14 @@ Module Ventanas
                     If arriba Is Nothing OrElse Not arriba.Visible OrElse Not vistas.Add(arriba) Then Return
                     Dim mensaje As FieldInfo = arriba.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                     textos.Add(If(mensaje Is Nothing, arriba.Text, mensaje.GetValue(arriba)))
-                    Dim respuesta As Action(Of Form) = If(pendientes.Count > 0, pendientes.Dequeue(), Sub(f) f.DialogResult = DialogResult.Cancel)
+                    Dim respuesta As Action(Of Form) = If(pendientes.Count > 0, pendientes.Dequeue(), Sub(f) f.Close())
                     arriba.BeginInvoke(New Action(
                         Sub()
                             Try
                                 respuesta(arriba)
                             Catch ex As Exception
                                 fallo = If(fallo, ex)
-                                arriba.DialogResult = DialogResult.Cancel
+                                arriba.Close()
                             End Try
                         End Sub))
                 End Sub
@@ -45,7 +45,7 @@ Module Ventanas
 
     ''' <summary>Clicks the button captioned texto.</summary>
     Public Function Pulsa(ByVal texto As String) As Action(Of Form)
-        Return Sub(f) Clic(Controles(f).OfType(Of Button)().First(Function(b) b.Text = texto))
+        Return Sub(f) Controles(f).OfType(Of Button)().First(Function(b) b.Text = texto).PerformClick()
     End Function
 
     ''' <summary>Types texto in the first empty text box or combo box, then accepts.</summary>
@@ -65,13 +65,9 @@ Module Ventanas
                End Sub
     End Function
 
-    ''' <summary>
-    ''' Raises the click of a button or grid as the user's click does, also while Mono keeps the
-    ''' window disabled just after a dialog that it opened has closed.
-    ''' </summary>
-    Public Sub Clic(ByVal control As Control)
-        Dim rejilla As Boolean = TypeOf control Is DataGridView
-        GetType(Control).GetMethod(If(rejilla, "OnMouseClick", "OnClick"), BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {If(rejilla, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0), EventArgs.Empty)})
+    ''' <summary>A click on the grid's current row, as the user picks it.</summary>
+    Public Sub Clic(ByVal rejilla As DataGridView)
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(rejilla, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
     End Sub
 
     ''' <summary>

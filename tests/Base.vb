@@ -1,8 +1,8 @@
 Imports System.Data.SQLite
 ''' <summary>
 ''' A new SQLite database chosen as Util.dataBase: clientes (two-field key; text, integer and real
-''' fields; pais refers to paises), paises (a lookup table of two columns) and notas (no declared
-''' key).
+''' fields; pais refers to paises), paises (a lookup table of two columns), notas (no declared
+''' key) and ventas (a key declared in another order than its fields).
 ''' </summary>
 Module Base
     Public Sub Nueva()
@@ -11,6 +11,7 @@ Module Base
             Ejecuta(cnn, "CREATE TABLE paises (clave TEXT PRIMARY KEY, nombre TEXT)")
             Ejecuta(cnn, "CREATE TABLE clientes (codigo TEXT, sucursal INTEGER, nombre TEXT, edad INTEGER, saldo REAL, pais TEXT, PRIMARY KEY (codigo, sucursal))")
             Ejecuta(cnn, "CREATE TABLE notas (texto TEXT, fecha TEXT)")
+            Ejecuta(cnn, "CREATE TABLE ventas (folio INTEGER, fecha TEXT, caja INTEGER, PRIMARY KEY (caja, folio))")
             For Each pais In {({"MX", "Mexico"}), ({"AR", "Argentina"}), ({"ES", "Espana"})}
                 Ejecuta(cnn, "INSERT INTO paises VALUES (@1, @2)", pais)
             Next

@@ -42,7 +42,8 @@ Public Class EsquemaTests
         Assert.All(clientes(3), Sub(t) Assert.Equal("", t))
         Assert.Equal({"1", "2"}, clientes(4))
         Assert.Equal({"1"}, Descripcion("notas")(4))
-        Assert.Equal(4L, Consulta("SELECT COUNT(*) FROM tablas"))
+        Assert.Equal({"3", "1"}, Descripcion("ventas")(4))
+        Assert.Equal(5L, Consulta("SELECT COUNT(*) FROM tablas"))
         Assert.Equal({"nombre"}, Descripcion("tablas")(0))
     End Sub
 

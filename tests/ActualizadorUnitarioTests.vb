@@ -1,22 +1,18 @@
-Public Class ActualizadorUnitarioTests
-    ''' <summary>
-    ''' Button2 as the user runs it: with no table it asks for one; with clientes, whose pais field
-    ''' the user relates with Button3 to ComboBox6 validated by paises, it writes clientes.vb.
-    ''' </summary>
-    <Fact>
-    Public Sub GenerarEscribeLaClaseSusCamposYSusValidaciones()
-        Base.NuevaProcesada()
-        Dim generado As String = Path.Combine(Application.StartupPath, "ActualizadorUnitarioPlantilla", "clientes.vb")
-        File.Delete(generado)
+''' <summary>
+''' A generator run from its menu item as the user runs it: Genera Software with no table chosen;
+''' then clientes, whose pais field is related with "Relaciona variables con Ventana" (Button3) to
+''' ComboBox6 validated by paises, and Genera Software again. Returns the windows' texts.
+''' </summary>
+Module Generador
+    Public Function Genera(ByVal opcion As Func(Of Melvovo, ToolStripMenuItem)) As List(Of String)
         Using principal As New Melvovo()
-            Dim textos = Responder(AddressOf principal.ActualizadorUnitarioToolStripMenuItem.PerformClick,
+            Return Responder(AddressOf opcion(principal).PerformClick,
                 Sub(f)
-                    Dim forma As actualizadorUnitario = f
-                    forma.Button2.PerformClick()
-                    EligeTabla(forma.ComboBox1, "clientes")
-                    forma.Button3.PerformClick()
-                    forma.Button2.PerformClick()
-                    forma.Close()
+                    Pulsa("Genera Software")(f)
+                    EligeTabla(Controles(f).OfType(Of ComboBox)().First(), "clientes")
+                    Pulsa("Relaciona variables con Ventana")(f)
+                    Pulsa("Genera Software")(f)
+                    f.Close()
                 End Sub,
                 Pulsa("OK"),
                 Sub(f)
@@ -26,9 +22,20 @@ Public Class ActualizadorUnitarioTests
                     forma.Button1.PerformClick()
                 End Sub,
                 Pulsa("No"), Pulsa("OK"))
-            Assert.Equal("Seleccione una tabla", textos(1))
-            Assert.Equal("Proceso Terminado, puede utilizar el actualizador Unitario de la tabla (clientes)", textos.Last())
         End Using
+    End Function
+End Module
+
+Public Class ActualizadorUnitarioTests
+    ''' <summary>With no table it asks for one; with clientes it writes clientes.vb.</summary>
+    <Fact>
+    Public Sub GenerarEscribeLaClaseSusCamposYSusValidaciones()
+        Base.NuevaProcesada()
+        Dim generado As String = Path.Combine(Application.StartupPath, "ActualizadorUnitarioPlantilla", "clientes.vb")
+        File.Delete(generado)
+        Dim textos As List(Of String) = Genera(Function(principal) principal.ActualizadorUnitarioToolStripMenuItem)
+        Assert.Equal("Seleccione una tabla", textos(1))
+        Assert.Equal("Proceso Terminado, puede utilizar el actualizador Unitario de la tabla (clientes)", textos.Last())
         Dim lineas As String() = File.ReadAllLines(generado)
         Dim codigo As String = File.ReadAllText(generado)
         Assert.Contains("Public Class clientes", lineas)

@@ -38,26 +38,30 @@ Module Util
     ''' table "tablas" with one row per table.
     ''' </summary>
     Public Sub procesarEsquemaBd()
-        Dim cnn As SQLiteConnection = ConectarBD()
-        Dim cmd As SQLiteCommand = cnn.CreateCommand()
-        Dim tablas As New List(Of String)
-        cmd.CommandText = "CREATE TABLE IF NOT EXISTS tablas (nombre TEXT PRIMARY KEY)"
-        cmd.ExecuteNonQuery()
-        cmd.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%'"
-        Dim lector As SQLiteDataReader = cmd.ExecuteReader()
-        While lector.Read()
-            tablas.Add(lector.GetString(0))
-        End While
-        lector.Close()
-        cmd.CommandText = "INSERT OR IGNORE INTO tablas (nombre) VALUES (@nombre)"
-        For Each tabla As String In tablas
-            describeTabla(cnn, tabla)
-            cmd.Parameters.Clear()
-            cmd.Parameters.AddWithValue("@nombre", tabla)
+        Try
+            Dim cnn As SQLiteConnection = ConectarBD()
+            Dim cmd As SQLiteCommand = cnn.CreateCommand()
+            Dim tablas As New List(Of String)
+            cmd.CommandText = "CREATE TABLE IF NOT EXISTS tablas (nombre TEXT PRIMARY KEY)"
             cmd.ExecuteNonQuery()
-        Next
-        cnn.Close()
-        MsgBox("El esquema de la base de datos ha sido procesado en la carpeta (" & rutaEsquema() & ")")
+            cmd.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%'"
+            Dim lector As SQLiteDataReader = cmd.ExecuteReader()
+            While lector.Read()
+                tablas.Add(lector.GetString(0))
+            End While
+            lector.Close()
+            cmd.CommandText = "INSERT OR IGNORE INTO tablas (nombre) VALUES (@nombre)"
+            For Each tabla As String In tablas
+                describeTabla(cnn, tabla)
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("@nombre", tabla)
+                cmd.ExecuteNonQuery()
+            Next
+            cnn.Close()
+            MsgBox("El esquema de la base de datos ha sido procesado en la carpeta (" & rutaEsquema() & ")")
+        Catch ex As Exception
+            MsgBox("procesarEsquemaBd: Error con mensaje (" & ex.Message & ") en la base de datos (" & dataBase & ")")
+        End Try
     End Sub
 
     ''' <summary>

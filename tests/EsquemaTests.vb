@@ -47,6 +47,18 @@ Public Class EsquemaTests
         Assert.Equal({"nombre"}, Descripcion("tablas")(0))
     End Sub
 
+    ''' <summary>Cancel when Procesa asks for the database: a message, and the main window stays.</summary>
+    <Fact>
+    Public Sub ProcesarSinBDCanceladaAvisaYLaVentanaSigue()
+        Util.dataBase = ""
+        Using principal As New Melvovo()
+            Responder(AddressOf principal.Show, Pulsa("Aceptar"))
+            Dim textos = Responder(AddressOf principal.ProcesaElEsquemaDeLaBDToolStripMenuItem.PerformClick, Pulsa("Cancel"), Pulsa("OK"))
+            Assert.StartsWith("procesarEsquemaBd: Error con mensaje (", textos.Last())
+            Assert.True(principal.Visible)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ComplementarLosCamposGuardaLasEdicionesYLasMuestraAlVolver()
         Base.NuevaProcesada()

@@ -40,8 +40,9 @@ Public Class actualizaArreglo
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim resp As String
-        ' The grid's last row is the empty new-row placeholder, so it is left out of the count.
-        nR = DataGridView1.RowCount - 1
+        ' The grid's last row is the empty new-row placeholder, so it is left out of the count, as
+        ' are the rows past the end of arr.
+        nR = Math.Min(DataGridView1.RowCount - 1, UBound(arr, 1))
         'regreso los datos al arreglo
         For i As Integer = 0 To nR - 1
             For j As Integer = 0 To nC - 1
@@ -92,7 +93,7 @@ Public Class actualizaArreglo
         nombreArchivoSalida = sstring & "TiposCapturaPara_" & tabla & ".txt"
 
         'regreso los datos al arreglo
-        nR = DataGridView1.RowCount - 1
+        nR = Math.Min(DataGridView1.RowCount - 1, UBound(arr, 1))
         For i = 0 To nR - 1
             For j = 0 To nC - 1
                 arr(i + 1, j + 1) = DataGridView1.Rows.Item(i).Cells(j).Value.ToString()

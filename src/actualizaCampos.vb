@@ -38,8 +38,9 @@ Public Class actualizaCampos
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' The last grid row is the empty new-row placeholder, so it is not copied.
-        nR = DataGridView1.RowCount - 1
+        ' The last grid row is the empty new-row placeholder, so it is not copied, nor any row past
+        ' the end of arr.
+        nR = Math.Min(DataGridView1.RowCount - 1, UBound(arr, 1))
         Dim r, c As Integer
         For r = 0 To nR - 1
             For c = 0 To nC - 1

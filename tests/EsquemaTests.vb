@@ -175,6 +175,36 @@ Public Class EsquemaTests
     End Sub
 
     ''' <summary>
+    ''' A grid that holds a row more than it was given, as Mono adds one on Tab past the last row:
+    ''' Aceptar, and Guardar in actualizaArreglo, hand back the rows that were given.
+    ''' </summary>
+    <Fact>
+    Public Sub LosEditoresConUnRenglonDeMasDevuelvenLosRenglonesRecibidos()
+        Dim campos(1, 3), tipos(1, 3) As String
+        For Each datos In {campos, tipos}
+            datos(1, 1) = "pais" : datos(1, 2) = "TextBox6" : datos(1, 3) = ""
+        Next
+        Dim nombres As String() = {"", "Campo", "Tipo De Captura", "Tabla"}
+        Dim clases As String() = {"", "String", "String", "String"}
+        Dim conRenglonDeMas As Action(Of Form) =
+            Sub(f)
+                Dim rejilla As DataGridView = Controles(f).OfType(Of DataGridView)().First()
+                rejilla.Rows(0).Cells(1).Value = "ComboBox6"
+                CType(rejilla.DataSource, DataTable).Rows.Add()
+                Pulsa("Aceptar")(f)
+            End Sub
+        Using editor As New actualizaCampos()
+            Responder(Sub() editor.inicia("Campos", campos, "clientes", nombres, 1, 3, clases), conRenglonDeMas)
+        End Using
+        Using editor As New actualizaArreglo()
+            Responder(Sub() editor.inicia("Tipos", tipos, "extra", nombres, 1, 3, clases), conRenglonDeMas, Pulsa("Yes"), Pulsa("OK"), Pulsa("OK"))
+        End Using
+        Assert.Equal("ComboBox6", campos(1, 2))
+        Assert.Equal("ComboBox6", tipos(1, 2))
+        Assert.Equal({"pais", "ComboBox6", ""}, File.ReadAllLines(Path.Combine(Application.StartupPath, "TiposCapturaPara_extra.txt")))
+    End Sub
+
+    ''' <summary>
     ''' Rows in key order; the exact search finds the whole value, the range search the first value
     ''' not below it; the clicked row's keys come back.
     ''' </summary>

@@ -337,13 +337,13 @@ Public Class actualizaArreglo
 
             While radioButton
                 respuesta = InputBox("Teclee el numero del controlpara " & tipoCaptura)
+                radioButton = False
                 Try
                     numero = Integer.Parse(respuesta)
                 Catch ex As Exception
                     radioButton = True
                     MsgBox("Debe teclear un numero")
                 End Try
-                radioButton = False
             End While
 
             ' The value becomes the chosen type followed by the number, e.g. "ComboBox" and 3 give

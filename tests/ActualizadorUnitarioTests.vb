@@ -74,4 +74,21 @@ Public Class ActualizaArregloTests
         Assert.Equal({"a", "TextBox1", "", "b", "ComboBox2", "paises"}, File.ReadAllLines(archivo))
         Assert.Equal({"a", "TextBox1", "", "b", "ComboBox2", "paises"}, leidos)
     End Sub
+
+    ''' <summary>An unknown capture type asks for the control number until one is typed.</summary>
+    <Fact>
+    Public Sub ElNumeroDeControlSePideHastaQueSeaUnNumero()
+        Dim datos(1, 3) As String
+        datos(1, 1) = "pais" : datos(1, 2) = "TextBox6" : datos(1, 3) = ""
+        Using editor As New actualizaArreglo()
+            Responder(Sub() editor.inicia("Tipos", datos, "prueba", {"", "Campo", "Tipo", "Tabla"}, 1, 3, {"", "String", "String", "String"}),
+                Sub(f)
+                    Teclea(editor.DataGridView1, 0, 1, "x")
+                    Application.DoEvents()
+                    editor.Button1.PerformClick()
+                End Sub,
+                Elige("ComboBox"), Escribe("x"), Pulsa("OK"), Escribe("y"), Pulsa("OK"), Escribe("6"), Pulsa("No"))
+        End Using
+        Assert.Equal("ComboBox6", datos(1, 2))
+    End Sub
 End Class

@@ -68,6 +68,8 @@ Public Class Seleccion
             ' The message includes the SQL text so a bad condition or table name can be seen.
             MsgBox("Seleccion: Error con mensaje (" & ex.Message & ")" _
                    & ControlChars.NewLine & "comando utilizado (" & sqlCmd & ")")
+            Me.Close()
+            Exit Sub
         End Try
 
         '    asignar origen de datos a la rejilla
@@ -87,7 +89,7 @@ Public Class Seleccion
         Dim i As Integer
         For i = 1 To nKeys
             'asignar los valores en Llaves(i) como los valores del renglon seleccionado
-            Llaves(i) = DataGridView1.CurrentRow.Cells(i - 1).Value.ToString
+            Llaves(i) = Convert.ToString(DataGridView1.CurrentRow.Cells(i - 1).Value)
         Next i
         '   Cerrar forma, y regresar al formato de caja de dialogo
         cnn.Close()
@@ -184,7 +186,10 @@ Public Class Seleccion
                     Exit Sub
                 End If
             Else
-                If argumento2.CompareTo(argumentoBusqueda) >= 0 Then
+                Dim comparacion As Integer = argumento2.CompareTo(argumentoBusqueda)
+                ' A numeric column is sorted by number, so it is compared by number too.
+                If Not TypeOf DataGridView1.Rows(i).Cells(colBusqueda).Value Is String And IsNumeric(argumento2) And IsNumeric(argumentoBusqueda) Then comparacion = CDbl(argumento2).CompareTo(CDbl(argumentoBusqueda))
+                If comparacion >= 0 Then
                     DataGridView1.Rows(i).Selected = True
                     DataGridView1.CurrentCell = _
                     DataGridView1.Rows(i).Cells(colBusqueda)

@@ -81,7 +81,7 @@ Public Class actualizaArreglo
         Dim nombreArchivoSalida As String
         Dim archSalida As IO.StreamWriter
         FolderBrowserDialog1.SelectedPath = Application.StartupPath & "\"
-        FolderBrowserDialog1.Tag = "Seleccione un directorio para generar la salida"
+        FolderBrowserDialog1.Description = "Seleccione un directorio para generar la salida"
         If (FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.Cancel) Then
             MsgBox("Operacion cancelada ")
             Exit Sub
@@ -104,6 +104,7 @@ Public Class actualizaArreglo
         ' this save writes.
         Call inicializaArchivoSalida(nombreArchivoSalida)
         archSalida = abreArchivoSalida(nombreArchivoSalida)
+        If archSalida Is Nothing Then Exit Sub
 
         ' The file format is one value per line, nC lines per row, row after row. For example, 2
         ' rows and 3 columns give 6 lines.
@@ -139,6 +140,7 @@ Public Class actualizaArreglo
 
         'leo la tabla de datos
         archEntrada = abreArchivoEntrada(nombreArchivoEntrada)
+        If archEntrada Is Nothing Then Exit Sub
         ' The first row is read before EndOfStream is checked, so nR is at least 1 once a file is
         ' opened.
         i = 0
@@ -180,6 +182,7 @@ Public Class actualizaArreglo
         nombreArchivoEntrada = Application.StartupPath & "\Salida\TiposCapturaPara_" & tabla & ".txt"
         If Not My.Computer.FileSystem.FileExists(nombreArchivoEntrada) Then Exit Sub
         archEntrada = abreArchivoEntrada(nombreArchivoEntrada)
+        If archEntrada Is Nothing Then Exit Sub
         i = 0
         For j = 0 To nC - 1
             arr(i + 1, j + 1) = archEntrada.ReadLine
@@ -258,10 +261,9 @@ Public Class actualizaArreglo
         Dim indiceColumna As Integer = e.ColumnIndex
         valor = e.FormattedValue.ToString
         columna = DataGridView1.Columns(e.ColumnIndex).Name
-        ' Columns 1 and 2 of the current row are read as text. A cell with no value here raises an
-        ' exception.
-        tCaptura = DataGridView1.Rows(e.RowIndex).Cells(1).Value.ToString
-        tExist = DataGridView1.Rows(e.RowIndex).Cells(2).Value.ToString
+        ' Columns 1 and 2 of the current row are read as text; a cell with no value reads as "".
+        tCaptura = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells(1).Value)
+        tExist = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells(2).Value)
         mensaje = ""
         If validarCampo(indiceColumna, valor, mensaje) = False Then
             DataGridView1.Rows(e.RowIndex).ErrorText = mensaje
@@ -308,7 +310,7 @@ Public Class actualizaArreglo
         datosP(1) = "Tipo de captura"
         datos(1, 1) = "TextBox"
         datos(2, 1) = "ComboBox"
-        datos(3, 1) = "MakedTextBox"
+        datos(3, 1) = "MaskedTextBox"
 
         Dim valor As String = valorTecleado
         If valor.ToUpper.Contains("TEXTBOX") Then

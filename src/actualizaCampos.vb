@@ -86,8 +86,8 @@ Public Class actualizaCampos
         Dim valorCapturado As String = e.FormattedValue.ToString()
         headerText = _
             DataGridView1.Columns(e.ColumnIndex).Name
-        tCaptura = DataGridView1.Rows(e.RowIndex).Cells(1).Value.ToString
-        tExist = DataGridView1.Rows(e.RowIndex).Cells(2).Value.ToString
+        tCaptura = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells(1).Value)
+        tExist = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells(2).Value)
         errorMessage = ""
         If Not validarCampo(columnIndex, valorCapturado, errorMessage) Then
             DataGridView1.Rows(e.RowIndex).ErrorText =
@@ -135,7 +135,7 @@ Public Class actualizaCampos
         nombreCol(1) = "Tipo de captura"
         arrTipos(1, 1) = "TextBox"
         arrTipos(2, 1) = "ComboBox"
-        arrTipos(3, 1) = "MakedTextBox"
+        arrTipos(3, 1) = "MaskedTextBox"
 
         Dim ti As String
         Dim res As String

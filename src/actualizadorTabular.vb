@@ -23,7 +23,7 @@ Public Class actualizadorTabular
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         FolderBrowserDialog1.SelectedPath = rutaS
-        FolderBrowserDialog1.Tag = "Seleccione un directorio para generar la salida"
+        FolderBrowserDialog1.Description = "Seleccione un directorio para generar la salida"
         If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
             MsgBox("Operacion cancelada ")
         Else
@@ -75,7 +75,12 @@ Public Class actualizadorTabular
 
         ' Every generator appends to the same <tabla>Tab.vb file, so this call order is the order
         ' of the sections in the output.
-        generaActualizadorTabular(tablaPrimaria, rutaE, rutaS)
+        Try
+            generaActualizadorTabular(tablaPrimaria, rutaE, rutaS)
+        Catch ex As IOException
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
         MsgBox("Proceso Terminado, puede utilizar el actualizador tabular de la tabla (" & tablaPrimaria & ")")
     End Sub
 
@@ -106,8 +111,8 @@ Public Class actualizadorTabular
         '
         '   Abre archivos Entrada y salida
         '
-        rw = abreArchivoSalida(arcSalida)
         rs = abreArchivoEntrada(arcEntrada)
+        rw = abreArchivoSalida(arcSalida)
         '
         '   Transfiere archivo
         '
@@ -131,8 +136,8 @@ Public Class actualizadorTabular
         '
         '   Abre archivos Entrada y salida
         '
-        rw = abreArchivoSalida(arcSalida)
         rs = abreArchivoEntrada(arcEntrada)
+        rw = abreArchivoSalida(arcSalida)
         '
         '   Transfiere archivo
         '
@@ -200,8 +205,8 @@ Public Class actualizadorTabular
         '
         '   Abre archivos Entrada y salida
         '
-        rw = abreArchivoSalida(arcSalida)
         rs = abreArchivoEntrada(arcEntrada)
+        rw = abreArchivoSalida(arcSalida)
         '
         '   Transfiere archivo
         '
@@ -223,8 +228,8 @@ Public Class actualizadorTabular
         '
         '   Abre archivos Entrada y salida
         '
-        rw = abreArchivoSalida(arcSalida)
         rs = abreArchivoEntrada(arcEntrada)
+        rw = abreArchivoSalida(arcSalida)
         '
         '   Transfiere archivo
         '
@@ -249,8 +254,8 @@ Public Class actualizadorTabular
         '
         '   Abre archivos Entrada y salida
         '
-        rw = abreArchivoSalida(arcSalida)
         rs = abreArchivoEntrada(arcEntrada)
+        rw = abreArchivoSalida(arcSalida)
         '
         '   Transfiere archivo
         '
@@ -271,6 +276,7 @@ Public Class actualizadorTabular
         ' Cells(2). Field 1 is never assigned from the grid here.
         For i As Integer = 2 To nCampos
             nc = i - 1
+            linea = ""
             If tiposCampos(i).ToLower.Equals("s") Then
                 linea = "        " & nombres(i) & " = DataGridView1.Rows(e.RowIndex).Cells(" & nc.ToString & ").Value.toString "
             End If
@@ -326,8 +332,8 @@ Public Class actualizadorTabular
         '
         '   Abre archivos Entrada y salida
         '
-        rw = abreArchivoSalida(arcSalida)
         rs = abreArchivoEntrada(arcEntrada)
+        rw = abreArchivoSalida(arcSalida)
         '
         '   Transfiere archivo
         '
@@ -454,29 +460,27 @@ Public Class actualizadorTabular
     End Sub
 
     ''' <summary>
-    ''' On failure this shows the error and returns Nothing.
+    ''' On failure this throws an IOException with the error.
     ''' </summary>
     Private Function abreArchivoSalida(ByVal archSalida As String) As StreamWriter
         Dim rw As StreamWriter = Nothing
         Try
             rw = New StreamWriter(archSalida, True)
         Catch ex As Exception
-            MsgBox("abreArchivoSalida: Archivo de salida con error " & archSalida & vbCrLf & ex.Message)
-            Return rw
+            Throw New IOException("abreArchivoSalida: Archivo de salida con error " & archSalida & vbCrLf & ex.Message, ex)
         End Try
         Return rw
     End Function
 
     ''' <summary>
-    ''' On failure this shows the error and returns Nothing.
+    ''' On failure this throws an IOException with the error.
     ''' </summary>
     Private Function abreArchivoEntrada(ByVal archEntrada As String) As StreamReader
         Dim rs As StreamReader = Nothing
         Try
             rs = New StreamReader(archEntrada)
         Catch ex As Exception
-            MsgBox("abreArchivoEntrada: Archivo de Entrada con error " & archEntrada & vbCrLf & ex.Message)
-            Return rs
+            Throw New IOException("abreArchivoEntrada: Archivo de Entrada con error " & archEntrada & vbCrLf & ex.Message, ex)
         End Try
         Return rs
     End Function

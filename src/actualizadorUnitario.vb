@@ -30,7 +30,7 @@ Public Class actualizadorUnitario
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         FolderBrowserDialog1.SelectedPath = rutaS
-        FolderBrowserDialog1.Tag = "Seleccione un directorio para generar la salida"
+        FolderBrowserDialog1.Description = "Seleccione un directorio para generar la salida"
         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.Cancel Then
             MsgBox("Operacion cancelada ")
         Else
@@ -86,7 +86,12 @@ Public Class actualizadorUnitario
             MsgBox("Seleccione una tabla")
             Exit Sub
         End If
-        generaActualizadorUnitario(tablaPrimaria, rutaE, rutaS)
+        Try
+            generaActualizadorUnitario(tablaPrimaria, rutaE, rutaS)
+        Catch ex As System.IO.IOException
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
         MsgBox("Proceso Terminado, puede utilizar el actualizador Unitario de la tabla (" & tablaPrimaria & ")")
 
     End Sub
@@ -138,9 +143,9 @@ Public Class actualizadorUnitario
 
         ' Creates or empties the file; every later writer opens it in append mode.
         inicializaArchivoSalida(archivoSalida)
-        archSalida = abreArchivoSalida(archivoSalida)
-
         archEntrada = abreArchivoEntrada(archivoRuta)
+
+        archSalida = abreArchivoSalida(archivoSalida)
 
         ' Copies the whole template. The line read when the loop ends is written too, so the last
         ' line is kept. An empty template yields one blank line, since ReadLine returns Nothing.
@@ -167,9 +172,9 @@ Public Class actualizadorUnitario
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaEncabezado.txt"
 
-        archSalida = abreArchivoSalida(archivoSalida)
-
         archEntrada = abreArchivoEntrada(archivoRuta)
+
+        archSalida = abreArchivoSalida(archivoSalida)
 
         contenido = archEntrada.ReadLine
         archSalida.WriteLine(contenido)
@@ -254,9 +259,9 @@ Public Class actualizadorUnitario
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantilla_Load.txt"
 
-        archSalida = abreArchivoSalida(archivoSalida)
-
         archEntrada = abreArchivoEntrada(archivoRuta)
+
+        archSalida = abreArchivoSalida(archivoSalida)
 
         contenido = archEntrada.ReadLine
         Do While Not archEntrada.EndOfStream
@@ -300,9 +305,9 @@ Public Class actualizadorUnitario
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaRecuperaValores.txt"
 
-        archSalida = abreArchivoSalida(archivoSalida)
-
         archEntrada = abreArchivoEntrada(archivoRuta)
+
+        archSalida = abreArchivoSalida(archivoSalida)
 
         contenido = archEntrada.ReadLine
         archSalida.WriteLine(contenido)
@@ -391,9 +396,9 @@ Public Class actualizadorUnitario
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaGuardaValores.txt"
 
-        archSalida = abreArchivoSalida(archivoSalida)
-
         archEntrada = abreArchivoEntrada(archivoRuta)
+
+        archSalida = abreArchivoSalida(archivoSalida)
 
         contenido = archEntrada.ReadLine
         archSalida.WriteLine(contenido)
@@ -456,9 +461,9 @@ Public Class actualizadorUnitario
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillavalidarTodasLasVariables.txt"
 
-        archSalida = abreArchivoSalida(archivoSalida)
-
         archEntrada = abreArchivoEntrada(archivoRuta)
+
+        archSalida = abreArchivoSalida(archivoSalida)
 
         contenido = archEntrada.ReadLine
         archSalida.WriteLine(contenido)
@@ -517,9 +522,9 @@ Public Class actualizadorUnitario
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaPanelALasVariables.txt"
 
-        archSalida = abreArchivoSalida(archivoSalida)
-
         archEntrada = abreArchivoEntrada(archivoRuta)
+
+        archSalida = abreArchivoSalida(archivoSalida)
 
         contenido = archEntrada.ReadLine
         archSalida.WriteLine(contenido)
@@ -600,9 +605,9 @@ Public Class actualizadorUnitario
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaVariablesAlPanel.txt"
 
-        archSalida = abreArchivoSalida(archivoSalida)
-
         archEntrada = abreArchivoEntrada(archivoRuta)
+
+        archSalida = abreArchivoSalida(archivoSalida)
 
         contenido = archEntrada.ReadLine
         archSalida.WriteLine(contenido)
@@ -656,9 +661,9 @@ Public Class actualizadorUnitario
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaMetodosEstandarSinCambio.txt"
 
-        archSalida = abreArchivoSalida(archivoSalida)
-
         archEntrada = abreArchivoEntrada(archivoRuta)
+
+        archSalida = abreArchivoSalida(archivoSalida)
 
 
         contenido = archEntrada.ReadLine
@@ -698,9 +703,9 @@ Public Class actualizadorUnitario
             Else
 
                 archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaValidarExistencia.txt"
-                archSalida = abreArchivoSalida(archivoSalida)
-                ' Activar cda vez que se va escribir
                 archEntrada = abreArchivoEntrada(archivoRuta)
+                ' Activar cda vez que se va escribir
+                archSalida = abreArchivoSalida(archivoSalida)
 
                 contenido = archEntrada.ReadLine
                 archSalida.WriteLine(contenido)
@@ -813,7 +818,7 @@ Public Class actualizadorUnitario
     End Sub
 
     ''' <summary>
-    ''' Opens in append mode. Shows a message and returns Nothing when the file cannot be opened.
+    ''' Opens in append mode. Throws an IOException with the message when the file cannot be opened.
     ''' </summary>
     Private Function abreArchivoSalida(ByVal archSalida As String) As System.IO.StreamWriter
         Dim objWriter As System.IO.StreamWriter = Nothing
@@ -821,15 +826,14 @@ Public Class actualizadorUnitario
         Try
             objWriter = New System.IO.StreamWriter(archSalida, True)
         Catch ex As Exception
-            MsgBox("abreArchivoSalida: Archivo de salida con error " & archSalida & vbCrLf & ex.Message)
-            Return objWriter
+            Throw New System.IO.IOException("abreArchivoSalida: Archivo de salida con error " & archSalida & vbCrLf & ex.Message, ex)
 
         End Try
         Return objWriter
     End Function
 
     ''' <summary>
-    ''' Shows a message and returns Nothing when the file cannot be opened.
+    ''' Throws an IOException with the message when the file cannot be opened.
     ''' </summary>
     Private Function abreArchivoEntrada(ByVal archEntrada As String) As System.IO.StreamReader
         Dim objReader As System.IO.StreamReader = Nothing
@@ -837,8 +841,7 @@ Public Class actualizadorUnitario
         Try
             objReader = New System.IO.StreamReader(archEntrada)
         Catch ex As Exception
-            MsgBox("abreArchivoEntrada: Archivo de Entrada con error " & archEntrada & vbCrLf & ex.Message)
-            Return objReader
+            Throw New System.IO.IOException("abreArchivoEntrada: Archivo de Entrada con error " & archEntrada & vbCrLf & ex.Message, ex)
         End Try
 
         Return objReader

@@ -150,12 +150,14 @@ Public Class completarEsquema
         Dim valores() As String
         Dim nulos() As String
         Dim tablas() As String
-        Dim keys(1) As Integer
+        Dim keys(1), nKeys As Integer
         Dim respuesta As String
 
         tabla = InputBox("Nombre de la Vista").Trim
-        ' The typed text becomes an Integer through implicit conversion.
-        nc = InputBox("Numero de campos que contiene la vista").Trim
+        If Not Integer.TryParse(InputBox("Numero de campos que contiene la vista").Trim, nc) Then
+            MsgBox("Debe teclear un numero")
+            Exit Sub
+        End If
 
         ReDim datos(nc, 3)
         ReDim nombres(nc)
@@ -191,8 +193,7 @@ Public Class completarEsquema
                     nulos(i) = "S"
                     tablas(i) = datos(i, 3)
                 Next
-                ' The first view field is saved as its only key. nKeys is changed for the whole
-                ' form, not just this view.
+                ' The first view field is saved as its only key.
                 keys(1) = 1
                 nKeys = 1
                 guardarDatosDeLaTabla(tabla, ruta, nombres, keys, nulos, valores, tablas)

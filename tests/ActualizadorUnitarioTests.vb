@@ -27,7 +27,9 @@ Module Generador
 End Module
 
 Public Class ActualizadorUnitarioTests
-    ''' <summary>With no table it asks for one; with clientes it writes clientes.vb.</summary>
+    ''' <summary>
+    ''' With no table it asks for one; with clientes it writes clientes.vb, or says why it can't.
+    ''' </summary>
     <Fact>
     Public Sub GenerarEscribeLaClaseSusCamposYSusValidaciones()
         Base.NuevaProcesada()
@@ -44,13 +46,21 @@ Public Class ActualizadorUnitarioTests
         Assert.Contains("Private Sub ComboBox6_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox6.LostFocus", codigo)
         Assert.Contains("Util.obtieneDescripcion( ""paises"", 2, K)", codigo)
         Assert.Contains("If Not Util.validar(TextBox4.Text,edad) Then", codigo)
+        File.Delete(generado)
+        Directory.CreateDirectory(generado)
+        Try
+            textos = Genera(Function(principal) principal.ActualizadorUnitarioToolStripMenuItem)
+        Finally
+            Directory.Delete(generado)
+        End Try
+        Assert.StartsWith("abreArchivoSalida: Archivo de salida con error", textos.Last())
     End Sub
 End Class
 
 Public Class ActualizaArregloTests
     ''' <summary>
     ''' Guardar writes TiposCapturaPara_&lt;tabla&gt;.txt in the chosen folder, one value per
-    ''' line; Leer loads a saved file back into the grid.
+    ''' line, or says why it can't; Leer loads a saved file back into the grid.
     ''' </summary>
     <Fact>
     Public Sub GuardarEscribeElArchivoYLeerLoCargaEnLaRejilla()
@@ -73,6 +83,18 @@ Public Class ActualizaArregloTests
         End Using
         Assert.Equal({"a", "TextBox1", "", "b", "ComboBox2", "paises"}, File.ReadAllLines(archivo))
         Assert.Equal({"a", "TextBox1", "", "b", "ComboBox2", "paises"}, leidos)
+        Dim textos As List(Of String)
+        Directory.CreateDirectory(archivo.Replace("prueba", "bloqueada"))
+        Using editor As New actualizaArreglo()
+            textos = Responder(Sub() editor.inicia("Tipos", datos, "bloqueada", {"", "Campo", "Tipo", "Tabla"}, 2, 3, {"", "String", "String", "String"}),
+                Sub(f)
+                    editor.Button3.PerformClick()
+                    editor.Button2.PerformClick()
+                End Sub,
+                Pulsa("OK"), Pulsa("OK"), Pulsa("OK"))
+        End Using
+        Directory.Delete(archivo.Replace("prueba", "bloqueada"))
+        Assert.StartsWith("Archivo de entrada salida con error", textos.Last())
     End Sub
 
     ''' <summary>An unknown capture type asks for the control number until one is typed.</summary>
@@ -87,8 +109,8 @@ Public Class ActualizaArregloTests
                     Application.DoEvents()
                     editor.Button1.PerformClick()
                 End Sub,
-                Elige("ComboBox"), Escribe("x"), Pulsa("OK"), Escribe("y"), Pulsa("OK"), Escribe("6"), Pulsa("No"))
+                Elige("MaskedTextBox"), Escribe("x"), Pulsa("OK"), Escribe("y"), Pulsa("OK"), Escribe("6"), Pulsa("No"))
         End Using
-        Assert.Equal("ComboBox6", datos(1, 2))
+        Assert.Equal("MaskedTextBox6", datos(1, 2))
     End Sub
 End Class

@@ -125,15 +125,26 @@ Public Class EsquemaTests
         Assert.Equal({"1", "2"}, clientes(4))
     End Sub
 
+    ''' <summary>
+    ''' A count that is not a number adds no view; a saved view leaves the keys of the table chosen
+    ''' before it as they were.
+    ''' </summary>
     <Fact>
     Public Sub AgregarUnaVistaLaDescribeConSuPrimerCampoComoLlave()
         Base.NuevaProcesada()
+        Dim textos As List(Of String)
+        Dim llaves As String() = Nothing
         Using principal As New Melvovo()
-            Responder(AddressOf principal.ComplementaElEsquemaDeLaBDToolStripMenuItem.PerformClick,
+            textos = Responder(AddressOf principal.ComplementaElEsquemaDeLaBDToolStripMenuItem.PerformClick,
                 Sub(f)
-                    CType(f, completarEsquema).Button3.PerformClick()
+                    Dim forma As completarEsquema = f
+                    EligeTabla(forma.ComboBox1, "clientes")
+                    forma.Button3.PerformClick()
+                    forma.Button3.PerformClick()
+                    forma.Button2.PerformClick()
                     f.Close()
                 End Sub,
+                Escribe("vistaMala"), Escribe("dos"), Pulsa("OK"),
                 Escribe("vistaSaldos"), Escribe("2"),
                 Sub(f)
                     Dim forma As actualizaCampos = f
@@ -142,8 +153,16 @@ Public Class EsquemaTests
                     forma.DataGridView1.Rows(1).Cells(1).Value = "TextBox2"
                     forma.Button1.PerformClick()
                 End Sub,
-                Pulsa("Yes"), Pulsa("OK"))
+                Pulsa("Yes"), Pulsa("OK"),
+                Sub(f)
+                    Dim forma As actualizaCampos = f
+                    llaves = forma.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray()
+                    forma.Button2.PerformClick()
+                End Sub,
+                Pulsa("No"))
         End Using
+        Assert.Equal("Debe teclear un numero", textos(3))
+        Assert.Equal({"codigo", "sucursal"}, llaves)
         Dim vista As String()() = Descripcion("vistaSaldos")
         Assert.Equal({"codigo", "saldo"}, vista(0))
         Assert.Equal("TextBox2", vista(2)(1))
@@ -206,7 +225,8 @@ Public Class EsquemaTests
 
     ''' <summary>
     ''' Rows in key order; the exact search finds the whole value, the range search the first value
-    ''' not below it; the clicked row's keys come back.
+    ''' not below it, by number in a numeric column; the clicked row's keys come back, empty for the
+    ''' new row. A condition that fails is shown and the list closes.
     ''' </summary>
     <Fact>
     Public Sub SeleccionListaEnOrdenDeLlaveBuscaYDevuelveLasLlaves()
@@ -226,13 +246,28 @@ Public Class EsquemaTests
                     seleccion.CheckBox1.Checked = False
                     seleccion.Button1.PerformClick()
                     hallados.Add(rejilla.CurrentRow.Cells(2).Value)
+                    seleccion.ComboBox1.SelectedItem = "saldo"
+                    seleccion.Button1.PerformClick()
+                    hallados.Add(rejilla.CurrentRow.Cells(2).Value)
                     Clic(rejilla)
                 End Sub,
-                Escribe("luis"), Escribe("M"))
+                Escribe("luis"), Escribe("M"), Escribe("6"))
         End Using
         Assert.Equal({"A1/1", "A1/2", "B2/1"}, orden)
-        Assert.Equal({"Luis", "Pedro"}, hallados)
-        Assert.Equal({"A1", "2"}, {llaves(1), llaves(2)})
+        Assert.Equal({"Luis", "Pedro", "Ana"}, hallados)
+        Assert.Equal({"A1", "1"}, {llaves(1), llaves(2)})
+        Using seleccion As New Seleccion()
+            Responder(Sub() seleccion.Inicia("clientes", llaves),
+                Sub(f)
+                    seleccion.DataGridView1.CurrentCell = seleccion.DataGridView1.Rows(3).Cells(0)
+                    Clic(seleccion.DataGridView1)
+                End Sub)
+        End Using
+        Assert.Equal({"", ""}, {llaves(1), llaves(2)})
+        Using seleccion As New Seleccion()
+            Dim textos = Responder(Sub() seleccion.Inicia("clientes", llaves, "WHERE nada = 1"), Pulsa("OK"))
+            Assert.StartsWith("Seleccion: Error con mensaje (", Assert.Single(textos))
+        End Using
     End Sub
 
     <Fact>

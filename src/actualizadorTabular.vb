@@ -270,6 +270,7 @@ Public Class actualizadorTabular
             linea = rs.ReadLine
         Loop
 
+        linea = ""
         Dim nc As Integer
         ' This starts at field 2 and reads grid column i - 1. For example, field 3 becomes
         ' Cells(2). Field 1 is never assigned from the grid here.

@@ -1,5 +1,22 @@
 Imports System.Reflection
 <Assembly: CollectionBehavior(CollectionBehavior.CollectionPerAssembly)>
+<Assembly: Xunit.v3.TestPipelineStartup(GetType(Arranque))>
+
+''' <summary>
+''' When the tests end, the runner starts a Task.Delay as Mono shuts down; Mono 6.8 aborts if that
+''' is the first timer of the process. One started here first lets the process end cleanly.
+''' </summary>
+Public Class Arranque
+    Implements Xunit.v3.ITestPipelineStartup
+
+    Public Function StartAsync(ByVal sink As Xunit.Sdk.IMessageSink) As Threading.Tasks.ValueTask Implements Xunit.v3.ITestPipelineStartup.StartAsync
+        Return New Threading.Tasks.ValueTask(Threading.Tasks.Task.Delay(1))
+    End Function
+
+    Public Function StopAsync() As Threading.Tasks.ValueTask Implements Xunit.v3.ITestPipelineStartup.StopAsync
+        Return New Threading.Tasks.ValueTask()
+    End Function
+End Class
 
 Public Class ProgramaTests
     ''' <summary>

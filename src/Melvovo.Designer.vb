@@ -27,14 +27,14 @@ Partial Class Melvovo
         Me.GeneraciónDeActualizadoresToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ActualizadorUnitarioToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ActualizadorTabularToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AyudaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalidaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SalidaToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EsquemaBDToolStripMenuItem, Me.GeneraciónDeActualizadoresToolStripMenuItem, Me.SalidaToolStripMenuItem, Me.SalidaToolStripMenuItem1})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EsquemaBDToolStripMenuItem, Me.GeneraciónDeActualizadoresToolStripMenuItem, Me.AyudaToolStripMenuItem, Me.SalidaToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(659, 24)
@@ -85,17 +85,17 @@ Partial Class Melvovo
         Me.ActualizadorTabularToolStripMenuItem.Size = New System.Drawing.Size(184, 22)
         Me.ActualizadorTabularToolStripMenuItem.Text = "Actualizador Tabular"
         '
+        'AyudaToolStripMenuItem
+        '
+        Me.AyudaToolStripMenuItem.Name = "AyudaToolStripMenuItem"
+        Me.AyudaToolStripMenuItem.Size = New System.Drawing.Size(24, 20)
+        Me.AyudaToolStripMenuItem.Text = "?"
+        '
         'SalidaToolStripMenuItem
         '
         Me.SalidaToolStripMenuItem.Name = "SalidaToolStripMenuItem"
-        Me.SalidaToolStripMenuItem.Size = New System.Drawing.Size(24, 20)
-        Me.SalidaToolStripMenuItem.Text = "?"
-        '
-        'SalidaToolStripMenuItem1
-        '
-        Me.SalidaToolStripMenuItem1.Name = "SalidaToolStripMenuItem1"
-        Me.SalidaToolStripMenuItem1.Size = New System.Drawing.Size(47, 20)
-        Me.SalidaToolStripMenuItem1.Text = "Salida"
+        Me.SalidaToolStripMenuItem.Size = New System.Drawing.Size(47, 20)
+        Me.SalidaToolStripMenuItem.Text = "Salida"
         '
         'Melvovo
         '
@@ -118,10 +118,10 @@ Partial Class Melvovo
     Friend WithEvents GeneraciónDeActualizadoresToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ActualizadorUnitarioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ActualizadorTabularToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SalidaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AyudaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SeleccionaLaBDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ProcesaElEsquemaDeLaBDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ComplementaElEsquemaDeLaBDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SalidaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalidaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class

@@ -38,9 +38,9 @@ Public Class Melvovo
             Util.CambiaDataBase()
         End If
         
-        Dim formActualiadorUnitario As actualizadorUnitario = New actualizadorUnitario()
-        formActualiadorUnitario.ShowDialog()
-        formActualiadorUnitario.Dispose()
+        Dim formActualizadorUnitario As actualizadorUnitario = New actualizadorUnitario()
+        formActualizadorUnitario.ShowDialog()
+        formActualizadorUnitario.Dispose()
     End Sub
 
     Private Sub ActualizadorTabularToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ActualizadorTabularToolStripMenuItem.Click
@@ -62,15 +62,11 @@ Public Class Melvovo
         bienvenida.Dispose()
     End Sub
 
-    Private Sub SalidaToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SalidaToolStripMenuItem1.Click
+    Private Sub SalidaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SalidaToolStripMenuItem.Click
         Me.Dispose()
     End Sub
 
-    ''' <summary>
-    ''' This item is captioned "?" and opens the help window; the exit item is
-    ''' SalidaToolStripMenuItem1.
-    ''' </summary>
-    Private Sub SalidaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SalidaToolStripMenuItem.Click
+    Private Sub AyudaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AyudaToolStripMenuItem.Click
         Dim ayuda As Ayuda = New Ayuda()
         ayuda.ShowDialog()
         ayuda.Dispose()

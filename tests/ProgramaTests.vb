@@ -34,7 +34,7 @@ Public Class ProgramaTests
         Assert.True(principal.Visible)
         Assert.Equal({"Esquema BD", "Generación de Actualizadores", "?", "Salida"}, principal.MenuStrip1.Items.Cast(Of ToolStripItem)().Select(Function(m) m.Text))
 
-        principal.SalidaToolStripMenuItem1.PerformClick()
+        principal.SalidaToolStripMenuItem.PerformClick()
         Assert.True(principal.IsDisposed)
     End Sub
 
@@ -42,7 +42,7 @@ Public Class ProgramaTests
     Public Sub ElMenuInterrogacionAbreLaAyuda()
         Using principal As New Melvovo()
             Dim ayuda As String = ""
-            Responder(AddressOf principal.SalidaToolStripMenuItem.PerformClick,
+            Responder(AddressOf principal.AyudaToolStripMenuItem.PerformClick,
                       Sub(f)
                           ayuda = Controles(f).OfType(Of Label)().First().Text
                           Pulsa("Cerrar")(f)

@@ -25,14 +25,13 @@ Public Class Seleccion
         '-----------------------------------------------
         'obtiene ruta de la aplicacion
         ruta = Application.StartupPath & "\"
-        Dim nOrden, i As Integer
+        Dim i As Integer
         ' Load runs inside ShowDialog, so nCampos and nKeys are already set by Inicia when these
         ' arrays are sized.
         Dim NomLLave(nCampos) As String
         Dim sqlCmd As String
         Dim cmd As DbCommand
         Dim adapterCreaCatalogo As SQLiteDataAdapter
-        Dim tablaArchivo, CampoArchivo(nCampos) As String
         Dim DataSetDelArchivo As DataSet
         Dim NumOrdenLLave(nKeys) As Integer
         '    aqui poner la tabla a buscar

@@ -254,13 +254,12 @@ Public Class actualizaArreglo
     End Sub
 
     Private Sub DataGridView1_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles DataGridView1.CellValidating
-        Dim valor, columna, mensaje As String
+        Dim valor, mensaje As String
         DataGridView1.RefreshEdit()
 
-        'recupero el nombre de la columna
+        'recupero el indice de la columna
         Dim indiceColumna As Integer = e.ColumnIndex
         valor = e.FormattedValue.ToString
-        columna = DataGridView1.Columns(e.ColumnIndex).Name
         ' Columns 1 and 2 of the current row are read as text; a cell with no value reads as "".
         tCaptura = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells(1).Value)
         tExist = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells(2).Value)

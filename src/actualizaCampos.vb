@@ -80,12 +80,9 @@ Public Class actualizaCampos
     End Sub
     Private Sub DataGridView1_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles DataGridView1.CellValidating
         DataGridView1.RefreshEdit()
-        Dim headerText As String
         Dim columnIndex As Integer = e.ColumnIndex
         Dim errorMessage As String
         Dim valorCapturado As String = e.FormattedValue.ToString()
-        headerText = _
-            DataGridView1.Columns(e.ColumnIndex).Name
         tCaptura = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells(1).Value)
         tExist = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells(2).Value)
         errorMessage = ""
@@ -141,9 +138,7 @@ Public Class actualizaCampos
         Dim res As String
         Dim tipoCaptura As String
         Dim dato As Integer
-        Dim numeroControl As String
         ti = valorTecleado
-        numeroControl = ""
         If ti.ToUpper.Contains("TEXTBOX") Then
             ti = "TextBox"
             Return True

@@ -103,7 +103,6 @@ Public Class actualizadorUnitario
     ''' </summary>
     Private Sub generaActualizadorUnitario(ByVal tabla As String, ByVal rutaEntrada As String, ByVal rutaSalida As String)
 
-        Dim archivoRuta As String
 
 
         generaImports(tabla, rutaEntrada, rutaSalida)
@@ -254,7 +253,6 @@ Public Class actualizadorUnitario
         Dim archivoRuta As String
         Dim contenido As String
         Dim i As Integer
-        Dim variables As String
 
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantilla_Load.txt"
@@ -391,7 +389,6 @@ Public Class actualizadorUnitario
         Dim archivoRuta As String
         Dim contenido As String
         Dim i As Integer
-        Dim variables As String
 
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaGuardaValores.txt"
@@ -456,7 +453,6 @@ Public Class actualizadorUnitario
         Dim archivoRuta As String
         Dim contenido As String
         Dim i As Integer
-        Dim variables As String
 
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillavalidarTodasLasVariables.txt"
@@ -655,8 +651,6 @@ Public Class actualizadorUnitario
         Dim archivoSalida As String
         Dim archivoRuta As String
         Dim contenido As String
-        Dim i As Integer
-        Dim variables As String
 
         archivoSalida = rutaSalida & tabla & ".vb"
         archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaMetodosEstandarSinCambio.txt"
@@ -690,10 +684,8 @@ Public Class actualizadorUnitario
         Dim archivoRuta As String
         Dim contenido As String
         Dim i As Integer
-        Dim variables As String
 
         archivoSalida = rutaSalida & tabla & ".vb"
-        archivoRuta = rutaEntrada & "ActualizadorUnitarioPlantillaValidacionesDeCamposEspecificos.txt"
 
         For i = 1 To nCampos
 

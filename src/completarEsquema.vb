@@ -139,7 +139,6 @@ Public Class completarEsquema
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim columnas(3) As String
-        Dim registros() As String
         Dim i, nc As Integer
         Dim tabla As String
         Dim datos(,) As String

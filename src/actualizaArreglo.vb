@@ -77,7 +77,7 @@ Public Class actualizaArreglo
     End Sub
     Private Sub escribe()
         Dim i, j As Integer
-        Dim sstring As String
+        Dim carpetaSalida As String
         Dim nombreArchivoSalida As String
         Dim archSalida As IO.StreamWriter
         FolderBrowserDialog1.SelectedPath = Application.StartupPath & "\"
@@ -87,10 +87,10 @@ Public Class actualizaArreglo
             Exit Sub
         End If
 
-        sstring = FolderBrowserDialog1.SelectedPath & "\"
+        carpetaSalida = FolderBrowserDialog1.SelectedPath & "\"
         ' The name must keep the "TiposCap" prefix to match the filter in lee, and the same
         ' pattern is looked up under Salida by leeSiYaExiste.
-        nombreArchivoSalida = sstring & "TiposCapturaPara_" & tabla & ".txt"
+        nombreArchivoSalida = carpetaSalida & "TiposCapturaPara_" & tabla & ".txt"
 
         'regreso los datos al arreglo
         nR = Math.Min(DataGridView1.RowCount - 1, UBound(arr, 1))
@@ -126,17 +126,17 @@ Public Class actualizaArreglo
     Private Sub lee()
         Dim nombreArchivoEntrada As String
         Dim archEntrada As IO.StreamReader
-        Dim fileReader As Object = New OpenFileDialog
+        Dim dialogo As New OpenFileDialog
         Dim i, j As Integer
 
-        fileReader.Filter = "Tipos De Captura |TiposCap*.txt"
-        fileReader.InitialDirectory = Application.StartupPath & "\"
-        fileReader.Title = "Seleccione un archivo para cargar los datos"
-        If (fileReader.ShowDialog() = Windows.Forms.DialogResult.Cancel) Then
+        dialogo.Filter = "Tipos De Captura |TiposCap*.txt"
+        dialogo.InitialDirectory = Application.StartupPath & "\"
+        dialogo.Title = "Seleccione un archivo para cargar los datos"
+        If (dialogo.ShowDialog() = Windows.Forms.DialogResult.Cancel) Then
             MsgBox("Operacion cancelada )")
             Exit Sub
         End If
-        nombreArchivoEntrada = fileReader.FileName
+        nombreArchivoEntrada = dialogo.FileName
 
         'leo la tabla de datos
         archEntrada = abreArchivoEntrada(nombreArchivoEntrada)
@@ -282,10 +282,10 @@ Public Class actualizaArreglo
     Private Function validarCampo(ByVal columna As Integer, ByRef valor As String, ByRef mensaje As String) As Boolean
 
         ' Column 0 is always accepted. Column 1 is the capture type and column 2 is the table.
-        Select Case columna - 1
-            Case 0
-                Return validatTipoCaptura(valor, mensaje)
+        Select Case columna
             Case 1
+                Return validatTipoCaptura(valor, mensaje)
+            Case 2
                 Return validatablaExistencia(valor, mensaje)
             Case Else
                 Return True
@@ -299,11 +299,11 @@ Public Class actualizaArreglo
     Private Function validatTipoCaptura(ByRef valorTecleado As String, ByRef mensaje As String) As Boolean
         Dim numero As Integer
         Dim datosP(1) As String
-        Dim datos(,) As String = New String(3, 1) {}
+        Dim datos(3, 1) As String
         Dim datosV() As String
         Dim campoN As Integer = 1
         ReDim datosV(campoN)
-        Dim radioButton As Boolean = False
+        Dim repetir As Boolean = False
         Dim respuesta As String
         Dim tipoCaptura As String
         datosP(1) = "Tipo de captura"
@@ -332,17 +332,17 @@ Public Class actualizaArreglo
             Try
                 numero = Integer.Parse(respuesta)
             Catch ex As Exception
-                radioButton = True
+                repetir = True
                 MsgBox("Debe teclear un numero")
             End Try
 
-            While radioButton
+            While repetir
                 respuesta = InputBox("Teclee el numero del controlpara " & tipoCaptura)
-                radioButton = False
+                repetir = False
                 Try
                     numero = Integer.Parse(respuesta)
                 Catch ex As Exception
-                    radioButton = True
+                    repetir = True
                     MsgBox("Debe teclear un numero")
                 End Try
             End While

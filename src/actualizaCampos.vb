@@ -126,7 +126,7 @@ Public Class actualizaCampos
         Dim arrTipos(3, 1) As String
         Dim resp() As String
         ReDim resp(1)
-        Dim r As Boolean = False
+        Dim repetir As Boolean = False
         Dim colC As Integer = 1
         Dim nombreCol(1) As String
         nombreCol(1) = "Tipo de captura"
@@ -159,19 +159,19 @@ Public Class actualizaCampos
         Try
             dato = Integer.Parse(res)
         Catch ex As Exception
-            r = True
+            repetir = True
             MsgBox("Debe teclear un numero")
         End Try
 
         ' This repeats until Integer.Parse succeeds. A cancelled InputBox returns "", which fails
         ' to parse and prompts again.
-        Do While r
+        Do While repetir
             res = InputBox("Teclee el numero del controlpara " & tipoCaptura)
-            r = False
+            repetir = False
             Try
                 dato = Integer.Parse(res)
             Catch ex As Exception
-                r = True
+                repetir = True
                 MsgBox("Debe teclear un numero")
             End Try
         Loop

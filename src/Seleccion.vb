@@ -9,8 +9,8 @@ Imports System.Data.SQLite
 Public Class Seleccion
     'rutas de donde se obtendran los datos
     Dim ruta As String = "", baseDeDatos As String = "", tablaPrimaria As String = ""
-    Dim condicionSelect As Object = ""
-    Dim stringOrder As Object = ""
+    Dim condicionSelect As String = ""
+    Dim stringOrder As String = ""
     ''' <summary>
     ''' Keys are stored from index 1, so a table with more than 20 keys would not fit.
     ''' </summary>
@@ -30,7 +30,7 @@ Public Class Seleccion
         ' arrays are sized.
         Dim NomLLave(nCampos) As String
         Dim sqlCmd As String
-        Dim cmd As DbCommand
+        Dim cmd As SQLiteCommand
         Dim adapterCreaCatalogo As SQLiteDataAdapter
         Dim DataSetDelArchivo As DataSet
         Dim NumOrdenLLave(nKeys) As Integer
@@ -50,9 +50,9 @@ Public Class Seleccion
         ' The condition is inserted as written between the table name and ORDER BY, so it must be
         ' a whole clause such as "WHERE X = 1".
         If (condicionSelect.Equals("")) Then
-            sqlCmd = ("SELECT *  FROM " & tablaPrimaria) + stringOrder
+            sqlCmd = "SELECT *  FROM " & tablaPrimaria & stringOrder
         Else
-            sqlCmd = ((("SELECT *  FROM " & tablaPrimaria) & " ") + condicionSelect) + stringOrder
+            sqlCmd = "SELECT *  FROM " & tablaPrimaria & " " & condicionSelect & stringOrder
         End If
         '    preparar conexion
         cnn = Util.ConectarBD()

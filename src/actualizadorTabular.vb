@@ -494,18 +494,18 @@ Public Class actualizadorTabular
             matriz(i, 2) = tiposCaptura(i)
             matriz(i, 3) = tablaExistencia(i)
         Next
-        Dim t1(3) As String
-        t1(1) = "String"
-        t1(2) = "String"
-        t1(3) = "String"
-        Dim n1(3) As String
-        n1(1) = "Campo"
-        n1(2) = "Tipo De Captura"
-        n1(3) = "Tabla para validar el campo"
-        Dim nu As Integer = nCampos
-        Dim x As New actualizaArreglo()
-        x.inicia("Actualización de la forma de captura de los campos", matriz, tablaPrimaria, n1, nu, 3, t1)
-        x.Dispose()
+        Dim tipocam(3) As String
+        tipocam(1) = "String"
+        tipocam(2) = "String"
+        tipocam(3) = "String"
+        Dim campos(3) As String
+        campos(1) = "Campo"
+        campos(2) = "Tipo De Captura"
+        campos(3) = "Tabla para validar el campo"
+        Dim nreg As Integer = nCampos
+        Dim varActualiza As New actualizaArreglo()
+        varActualiza.inicia("Actualización de la forma de captura de los campos", matriz, tablaPrimaria, campos, nreg, 3, tipocam)
+        varActualiza.Dispose()
         '
         '   Transfiere la información al arreglo de guardar
         '

@@ -144,12 +144,12 @@ Public Class completarEsquema
         Dim datos(,) As String
         ' These locals hide the fields of the same name, so the selected table's arrays are left
         ' untouched.
-        Dim tiposCaptura(3) As String
+        Dim captura(3) As String
         Dim nombres() As String
-        Dim valores() As String
-        Dim nulos() As String
-        Dim tablas() As String
-        Dim keys(1), nKeys As Integer
+        Dim tiposCaptura() As String
+        Dim tiposCampos() As String
+        Dim tablaExistencia() As String
+        Dim keys(1) As Integer
         Dim respuesta As String
 
         tabla = InputBox("Nombre de la Vista").Trim
@@ -160,13 +160,13 @@ Public Class completarEsquema
 
         ReDim datos(nc, 3)
         ReDim nombres(nc)
-        ReDim nulos(nc)
-        ReDim valores(nc)
-        ReDim tablas(nc)
+        ReDim tiposCampos(nc)
+        ReDim tiposCaptura(nc)
+        ReDim tablaExistencia(nc)
 
-        tiposCaptura(1) = "String"
-        tiposCaptura(2) = "String"
-        tiposCaptura(3) = "String"
+        captura(1) = "String"
+        captura(2) = "String"
+        captura(3) = "String"
 
         columnas(1) = "Nombre del Campo"
         columnas(2) = "Tipo De Captura"
@@ -178,7 +178,7 @@ Public Class completarEsquema
             datos(i, 3) = ""
         Next
         Dim registro As New actualizaCampos
-        registro.inicia("Agregar una vista al esquema", datos, tabla, columnas, nc, 3, tiposCaptura)
+        registro.inicia("Agregar una vista al esquema", datos, tabla, columnas, nc, 3, captura)
         registro.Dispose()
 
         respuesta = MessageBox.Show("La información no ha sido guardada ¿Desea guardarla ahora?", "¿Guardar?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2, MessageBoxOptions.RightAlign).ToString
@@ -186,16 +186,13 @@ Public Class completarEsquema
             Case Is = "Yes"
                 For i = 1 To nc
                     nombres(i) = datos(i, 1)
-                    valores(i) = datos(i, 2)
-                    ' nulos, valores and tablas take the places of field types, capture types and
-                    ' validating tables in the save call below.
-                    nulos(i) = "S"
-                    tablas(i) = datos(i, 3)
+                    tiposCaptura(i) = datos(i, 2)
+                    tiposCampos(i) = "S"
+                    tablaExistencia(i) = datos(i, 3)
                 Next
                 ' The first view field is saved as its only key.
                 keys(1) = 1
-                nKeys = 1
-                guardarDatosDeLaTabla(tabla, ruta, nombres, keys, nulos, valores, tablas)
+                guardarDatosDeLaTabla(tabla, ruta, nombres, keys, tiposCampos, tiposCaptura, tablaExistencia)
                 MsgBox("La informacion ha sido guardada en la carpeta (" & ruta & ")")
 
             Case Else

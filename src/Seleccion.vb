@@ -1,6 +1,5 @@
 Imports System
 Imports System.Data
-Imports System.Data.Common
 Imports System.Data.SQLite
 ''' <summary>
 ''' Lists the rows of one table and returns the clicked row's first nKeys cell values to the caller
